@@ -8,7 +8,8 @@ Module Auxiliar
 
     ''' <summary>
     ''' FRM_Fidelidade without its constructor's checks (the licence check always refuses here): Form's
-    ''' constructor, the class's field initialisers and InitializeComponent, as the constructor runs them.
+    ''' constructor, the class's field initialisers, InitializeComponent and its Handles MyBase.* hookups, as the
+    ''' constructor runs them.
     ''' </summary>
     Function TelaSemLicenca() As FRM_Fidelidade
         Dim Tela = CType(Runtime.Serialization.FormatterServices.GetUninitializedObject(GetType(FRM_Fidelidade)), FRM_Fidelidade)
@@ -18,6 +19,10 @@ Module Auxiliar
         Next
         GetType(FRM_Fidelidade).GetField("FRM", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(Tela, New FRM_Msgbox)
         Chama(Tela, "InitializeComponent")
+        For Each Metodo In GetType(FRM_Fidelidade).GetMethods(BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.DeclaredOnly).Where(Function(m) m.Name.StartsWith("FRM_Fidelidade_"))
+            Dim Evento = GetType(Form).GetEvent(Metodo.Name.Substring(15))
+            Evento.AddEventHandler(Tela, [Delegate].CreateDelegate(Evento.EventHandlerType, Tela, Metodo))
+        Next
         Return Tela
     End Function
 
@@ -35,6 +40,36 @@ Module Auxiliar
 
     Sub Esc(ByVal Tela As FRM_Fidelidade)
         Chama(Tela, "OnKeyDown", New KeyEventArgs(Keys.Escape))
+    End Sub
+
+    ''' <summary>Points UsarFLD at the loyalty database named by [Configurações Fidelidade], as AtribuiLicenca does after its checks.</summary>
+    Sub ConectaFidelidade(Optional ByVal Remoto As Boolean = False)
+        Assert.That(UsarCLS.CampoOptional(UsarCLS.ConexaoMDB, "SELECT [Servidor], [Banco], [Usuario], [Senha] FROM [Configurações Fidelidade]", False, True, "Servidor", "Banco", "Usuario", "Senha"), [Is].True)
+        UsarFLD.ConexaoBD = "data source=" & UsarCLS.Retorno1 & ";database=" & UsarCLS.Retorno2 & "; UID=" & UsarCLS.Retorno3 & "; pwd=" & UsarCLS.Retorno4 & ";"
+        UsarFLD.RemotoBD = Remoto
+    End Sub
+
+    ''' <summary>Runs SQL with its parameters (name, value, ...) on the loyalty database; the first table of what it returns.</summary>
+    Function NoBanco(ByVal Texto As String, ByVal ParamArray Parametros() As Object) As DataTable
+        Using Comando As New SqlClient.SqlCommand(Texto, New SqlClient.SqlConnection(UsarFLD.ConexaoBD))
+            For i As Integer = 0 To Parametros.Length - 1 Step 2
+                Comando.Parameters.AddWithValue(Parametros(i), Parametros(i + 1))
+            Next
+            Dim Tabela As New DataTable
+            Using Adaptador As New SqlClient.SqlDataAdapter(Comando)
+                Adaptador.Fill(Tabela)
+            End Using
+            Return Tabela
+        End Using
+    End Function
+
+    ''' <summary>A card row in [Fotos]: enabled, valid for a month, password 11223344 encrypted as the screen stores it.</summary>
+    Sub Cartao(ByVal Codigo As Integer, ByVal Nome As String, Optional ByVal Pontos As Double = 25.5, Optional ByVal Habilitado As Boolean = True, Optional ByVal Renovacao As Date = Nothing, Optional ByVal Foto As Byte() = Nothing)
+        NoBanco("DELETE FROM [Fotos] WHERE [Código Cliente] = @Codigo", "@Codigo", Codigo)
+        NoBanco("INSERT INTO [Fotos] ([Código Cliente], [Loja], [Nome Cliente], [RG], [CPF], [Senha], [Pontos], [Pontos Acumulados], [Visitas], [Habilitado], [Liberado], [Data Renovação], [Foto]) " &
+            "VALUES (@Codigo, 1, @Nome, '12.345.678-9', '123.456.789-09', @Senha, @Pontos, 40, 0, @Habilitado, 0, @Renovacao, @Foto)",
+            "@Codigo", Codigo, "@Nome", If(Nome, CObj(DBNull.Value)), "@Senha", UsarCPT.CriptografaMisterChef("11223344", True), "@Pontos", Pontos, "@Habilitado", Habilitado,
+            "@Renovacao", If(Renovacao = Nothing, Today.AddMonths(1), Renovacao), "@Foto", If(Foto, CObj(DBNull.Value)))
     End Sub
 
 End Module

@@ -57,9 +57,10 @@ Namespace ClassesMisterChefNet
 
 #Region "Conexões"
 
+        ''' <summary>The local server as SqlClient reaches it: localhost when [Rede Local] names this computer.</summary>
         Public ReadOnly Property ServidorDadosLocal As String
             Get
-                Return ServidorLocal
+                Return If(ServidorLocal = ConsultaNomePC(), "localhost", ServidorLocal)
             End Get
         End Property
 
