@@ -7,4 +7,5 @@ dotnet build Fidelidade.sln -nologo -v q || exit 1
 pids=$(bash scripts/standins.sh data)
 trap 'kill $pids 2>/dev/null' EXIT
 cd example/bin/Debug/net48
+export http_proxy=http://127.0.0.1:8099   # Service1 reaches the web service stand-in through this setting
 if [ -n "${DISPLAY:-}" ]; then mono Example.exe; else xvfb-run -a -s "-screen 0 1024x768x24 -noreset" mono Example.exe; fi

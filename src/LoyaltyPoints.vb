@@ -28,7 +28,10 @@ Public Class LoyaltyPoints
             If Remoto Then
                 Dim wsFideli As New br.com.welvevik.www.Service1
 
-                wsFideli.RetornaDataSet("", "SELECT [Pontos] FROM [Clientes] WHERE [Código] = " & codigoSql, True)
+                Dim dtsPontos As DataSet = wsFideli.RetornaDataSet("", "SELECT [Pontos] FROM [Clientes] WHERE [Código] = " & codigoSql, True)
+                If dtsPontos.Tables(0).Rows.Count = 0 Then Exit Function
+                clPontoFidelidade = dtsPontos.Tables(0).Rows(0).Item("Pontos")
+                ConsultaPt = True
 
             Else
                 If Not UsarCLS.ProcuraCampoBD1("Pontos", ConnBD, "SELECT [Pontos] FROM [Clientes] WHERE [Código] = " & codigoSql, False) Then

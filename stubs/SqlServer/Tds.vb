@@ -89,7 +89,8 @@ Module Tds
     ''' <summary>Runs the command: each result set as COLMETADATA, ROWs and a DONE, then the DONE of the rows changed.</summary>
     Function Resultados(ByVal Comando As SqliteCommand, ByVal TipoDone As Byte) As Byte()
         Dim Saida As New List(Of Byte)
-        Using Leitor = Comando.ExecuteReader()
+        ' disposing the command finalizes its statements, so that SQLite commits what they wrote
+        Using Uso = Comando, Leitor = Comando.ExecuteReader()
             Do
                 If Leitor.FieldCount > 0 Then
                     Dim Linhas As New List(Of Object())
