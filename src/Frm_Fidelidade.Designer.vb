@@ -96,6 +96,7 @@ Partial Class FRM_Fidelidade
         PowerButtonMenuItem12 = New Arcadia.PowerTouch.PowerButtonMenuItem
         PowerButtonMenuItem13 = New Arcadia.PowerTouch.PowerButtonMenuItem
         Timer2 = New System.Windows.Forms.Timer(Me.components)
+        IO1 = New AxIOLib.AxIO
         Panel1.SuspendLayout()
         gboxTeclado.SuspendLayout()
         GroupBox1.SuspendLayout()

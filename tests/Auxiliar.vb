@@ -49,9 +49,13 @@ Module Auxiliar
         UsarFLD.RemotoBD = Remoto
     End Sub
 
-    ''' <summary>Runs SQL with its parameters (name, value, ...) on the loyalty database; the first table of what it returns.</summary>
+    ''' <summary>Runs SQL with its parameters (name, value, ...) on the loyalty database, or on Conexao; the first table of what it returns.</summary>
     Function NoBanco(ByVal Texto As String, ByVal ParamArray Parametros() As Object) As DataTable
-        Using Comando As New SqlClient.SqlCommand(Texto, New SqlClient.SqlConnection(UsarFLD.ConexaoBD))
+        Return NaConexao(UsarFLD.ConexaoBD, Texto, Parametros)
+    End Function
+
+    Function NaConexao(ByVal Conexao As String, ByVal Texto As String, ByVal ParamArray Parametros() As Object) As DataTable
+        Using Comando As New SqlClient.SqlCommand(Texto, New SqlClient.SqlConnection(Conexao))
             For i As Integer = 0 To Parametros.Length - 1 Step 2
                 Comando.Parameters.AddWithValue(Parametros(i), Parametros(i + 1))
             Next
