@@ -1,5 +1,6 @@
 ' Stand-in for Arcadia.PowerTouch, a commercial touch-button library that no registry serves.
-' PowerButton is a plain Button that keeps every property the designer sets; it draws nothing of its own.
+' PowerButton is a plain Button that keeps every property the designer sets; of its looks it draws only the
+' gradient (or the disabled gradient) behind its text, so that the text keeps the contrast it was given.
 Namespace Arcadia.PowerTouch
 
     Public Class PowerButtonEnum
@@ -85,6 +86,21 @@ Namespace Arcadia.PowerTouch
         Public Property TextMargins As String
         Public Property TextWrap As Boolean
         Public Property XPColorScheme As PowerButtonEnum.asdXPColorScheme
+
+        Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
+            Dim Ativo = Enabled Or Not DisabledGradient
+            If Not (If(Enabled, Gradient, DisabledGradient)) Then
+                MyBase.OnPaint(e)
+                Return
+            End If
+            Using Fundo As New Drawing2D.LinearGradientBrush(ClientRectangle, If(Ativo, GradientColor1, DisabledGradientColor1), If(Ativo, GradientColor2, DisabledGradientColor2), Drawing2D.LinearGradientMode.Vertical)
+                e.Graphics.FillRectangle(Fundo, ClientRectangle)
+            End Using
+            If BorderStyle <> PowerButtonEnum.asdBorderStyle.BorderNone Then ControlPaint.DrawBorder(e.Graphics, ClientRectangle, BorderColor, ButtonBorderStyle.Solid)
+            Dim Formato = TextFormatFlags.WordBreak Or TextFormatFlags.HorizontalCenter Or TextFormatFlags.VerticalCenter
+            If TextAlign = ContentAlignment.MiddleLeft Then Formato = TextFormatFlags.Left Or TextFormatFlags.VerticalCenter
+            TextRenderer.DrawText(e.Graphics, Text, If(Ativo, Font, If(DisabledFont, Font)), ClientRectangle, If(Ativo, ForeColor, DisabledForeColor), Formato)
+        End Sub
     End Class
 
 End Namespace
