@@ -38,6 +38,23 @@ Module Auxiliar
         Next
     End Sub
 
+    ''' <summary>Presses a key of the screen's touch keypad.</summary>
+    Sub Tecla(ByVal Tela As FRM_Fidelidade, ByVal ParamArray Teclas() As String)
+        For Each Texto In Teclas
+            Tela.ControleTeclado1.Controls.OfType(Of Button).First(Function(b) b.Text = Texto).PerformClick()
+        Next
+    End Sub
+
+    ''' <summary>Lets the screen's timers run until Condicao holds (five seconds at most); whether it holds.</summary>
+    Function Espera(ByVal Condicao As Func(Of Boolean)) As Boolean
+        Dim Limite = Now.AddSeconds(5)
+        While Not Condicao() AndAlso Now < Limite
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        End While
+        Return Condicao()
+    End Function
+
     Sub Esc(ByVal Tela As FRM_Fidelidade)
         Chama(Tela, "OnKeyDown", New KeyEventArgs(Keys.Escape))
     End Sub
