@@ -37,4 +37,12 @@ Public Class DisplayTests
         Next
     End Sub
 
+    <Test>
+    Public Sub DisplaysThatNeedWindowsDllsAnswerFalse()
+        For Each Tipo In {"GERTEC USB", "BEMATECH VC-10"}
+            Configura(Tipo, "COM1")
+            Assert.That(EnviaDisplayCliente(New AxIOLib.AxIO, "POR FAVOR,", "CARTAO FIDELIDADE..."), [Is].False, Tipo)
+        Next
+    End Sub
+
 End Class

@@ -1,3 +1,4 @@
+' The security class; its licence check always refuses here (no licence can be had), and nothing passes it.
 Option Strict Off
 Option Explicit On
 
