@@ -90,7 +90,7 @@ Namespace ClassesMisterChefNet
 
         Public ReadOnly Property ConexaoDadosLocal As String
             Get
-                Return "data source=" & ServidorLocal & ";DataBase=" & BancoDadosLocal & ";UID=" & UsuarioLocal & ";pwd=" & SenhaLocal & ";"
+                Return "data source=" & ServidorDadosLocal & ";DataBase=" & BancoDadosLocal & ";UID=" & UsuarioDadosLocal & ";pwd=" & SenhaDadosLocal & ";"
             End Get
         End Property
 
