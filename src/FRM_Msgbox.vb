@@ -102,7 +102,8 @@ Public Class FRM_Msgbox
                 If PaintLOAD Then
 
                     ' Style must equal one of these combined values exactly. For example, YesNo +
-                    ' Question is 4 + 32 = 36, and adding DefaultButton2 gives 36 + 256 = 292. Any
+                    ' Question is 4 + 32 = 36, and adding DefaultButton2 gives 36 + 256 = 292. A
+                    ' plain OkOnly, YesNo or YesNoCancel takes the layout of its usual icon. Any
                     ' other value matches no case, so every button keeps Visible = False from the
                     ' designer.
                     Select Case Style
@@ -126,7 +127,7 @@ Public Class FRM_Msgbox
                             btCancela3.Visible = False
                             pbImage.Image = ImageList1.Images(1)
                             SetFocus(btOk1)
-                        Case MsgBoxStyle.Information
+                        Case MsgBoxStyle.Information, MsgBoxStyle.OkOnly
                             btOk1.Visible = True
                             btSim2.Visible = False
                             btNao2.Visible = False
@@ -137,7 +138,7 @@ Public Class FRM_Msgbox
                             SetFocus(btOk1)
                         ' Two-button layouts use btSim2/btNao2, and three-button layouts use
                         ' btSim3/btNao3/btCancela3, because they sit at different positions.
-                        Case MsgBoxStyle.YesNo + MsgBoxStyle.Question
+                        Case MsgBoxStyle.YesNo + MsgBoxStyle.Question, MsgBoxStyle.YesNo
                             btOk1.Visible = False
                             btSim2.Visible = True
                             btNao2.Visible = True
@@ -146,7 +147,7 @@ Public Class FRM_Msgbox
                             btCancela3.Visible = False
                             pbImage.Image = ImageList1.Images(3)
                             SetFocus(btSim2)
-                        Case MsgBoxStyle.YesNo + MsgBoxStyle.Question + MsgBoxStyle.DefaultButton2
+                        Case MsgBoxStyle.YesNo + MsgBoxStyle.Question + MsgBoxStyle.DefaultButton2, MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2
                             btOk1.Visible = False
                             btSim2.Visible = True
                             btNao2.Visible = True
@@ -155,7 +156,7 @@ Public Class FRM_Msgbox
                             btCancela3.Visible = False
                             pbImage.Image = ImageList1.Images(3)
                             SetFocus(btNao2)
-                        Case MsgBoxStyle.YesNoCancel + MsgBoxStyle.Question
+                        Case MsgBoxStyle.YesNoCancel + MsgBoxStyle.Question, MsgBoxStyle.YesNoCancel
                             btOk1.Visible = False
                             btSim2.Visible = False
                             btNao2.Visible = False
@@ -164,7 +165,7 @@ Public Class FRM_Msgbox
                             btCancela3.Visible = True
                             pbImage.Image = ImageList1.Images(3)
                             SetFocus(btSim3)
-                        Case MsgBoxStyle.YesNoCancel + MsgBoxStyle.Question + MsgBoxStyle.DefaultButton2
+                        Case MsgBoxStyle.YesNoCancel + MsgBoxStyle.Question + MsgBoxStyle.DefaultButton2, MsgBoxStyle.YesNoCancel + MsgBoxStyle.DefaultButton2
                             btOk1.Visible = False
                             btSim2.Visible = False
                             btNao2.Visible = False

@@ -577,7 +577,7 @@ Public Class FRM_Fidelidade
 
     Private Sub FRM_Fidelidade_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles MyBase.Paint
         Try
-            CampoFoco(txtCodigo, False)
+            If Me.txtCodigo.Text = Nullo Then CampoFoco(txtCodigo, False)
         Catch ex As Exception
 
         End Try

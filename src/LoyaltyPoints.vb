@@ -101,12 +101,13 @@ Public Class LoyaltyPoints
                 wsFideli.RetornaDataSet("", Comando, True)
 
             Else
-                Dim ConnSql As New System.Data.SqlClient.SqlConnection(ConnBD)
-                Dim EXCQuery As System.Data.SqlClient.SqlCommand = New System.Data.SqlClient.SqlCommand(Comando, ConnSql)
-                EXCQuery.CommandTimeout = 0
-                EXCQuery.Connection.Open()
-                EXCQuery.ExecuteNonQuery()
-                EXCQuery.Connection.Close()
+                Using ConnSql As New System.Data.SqlClient.SqlConnection(ConnBD)
+                    Dim EXCQuery As System.Data.SqlClient.SqlCommand = New System.Data.SqlClient.SqlCommand(Comando, ConnSql)
+                    EXCQuery.CommandTimeout = 0
+                    EXCQuery.Connection.Open()
+                    EXCQuery.ExecuteNonQuery()
+                    EXCQuery.Connection.Close()
+                End Using
             End If
 
             ComandoExcuta = True

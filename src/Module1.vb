@@ -28,8 +28,8 @@ Module Module1
     ''' fall back to the defaults shown. Module fields initialise in textual order, so declarations
     ''' that others use must stay above them.
     ''' </summary>
-    Public Nullo As String = "", Servidor As String = UsarCLS.CampoRetornoINI("Rede", "Servidor", UsarCLS.ConsultaNomePC.Trim, UsarCLS.arqConfig), BancoDados As String = UsarCLS.CampoRetornoINI("Rede", "Banco", "MISTERCHEFNET", UsarCLS.arqConfig), Usuario As String = UsarCLS.CampoRetornoINI("Rede", "Usuario", "sa", UsarCLS.arqConfig), Senha As String = UsarCLS.CampoRetornoINI("Rede", "Senha", "MISTERCHEFNET", UsarCLS.arqConfig)
-    Public ServidorLocal As String = UsarCLS.CampoRetornoINI("Rede Local", "Servidor", UsarCLS.ConsultaNomePC.Trim, UsarCLS.arqConfig), BancoDadosLocal As String = UsarCLS.CampoRetornoINI("Rede Local", "Banco", "MISTERCHEFNET", UsarCLS.arqConfig), UsuarioLocal As String = UsarCLS.CampoRetornoINI("Rede Local", "Usuario", "sa", UsarCLS.arqConfig), SenhaLocal As String = UsarCLS.CampoRetornoINI("Rede Local", "Senha", "MISTERCHEFNET", UsarCLS.arqConfig)
+    Public Nullo As String = "", Servidor As String = UsarCLS.CampoRetornoINI("Rede", "Servidor", UsarCLS.ConsultaNomePC.Trim, UsarCLS.arqConfig), BancoDados As String = UsarCLS.CampoRetornoINI("Rede", "Banco", "MISTERCHEFNET", UsarCLS.arqConfig), Usuario As String = UsarCLS.CampoRetornoINI("Rede", "Usuario", "sa", UsarCLS.arqConfig), Senha As String = UsarCLS.CampoRetornoINI("Rede", "Senha", Nullo, UsarCLS.arqConfig)
+    Public ServidorLocal As String = UsarCLS.CampoRetornoINI("Rede Local", "Servidor", UsarCLS.ConsultaNomePC.Trim, UsarCLS.arqConfig), BancoDadosLocal As String = UsarCLS.CampoRetornoINI("Rede Local", "Banco", "MISTERCHEFNET", UsarCLS.arqConfig), UsuarioLocal As String = UsarCLS.CampoRetornoINI("Rede Local", "Usuario", "sa", UsarCLS.arqConfig), SenhaLocal As String = UsarCLS.CampoRetornoINI("Rede Local", "Senha", Nullo, UsarCLS.arqConfig)
     ''' <summary>
     ''' Pooling = false makes every Open below create a new physical connection, so a connection
     ''' test reflects the server's state right now.
@@ -42,7 +42,7 @@ Module Module1
     ''' <summary>
     ''' IO is late-bound, so Open, WriteString and Close are resolved at run time. The function
     ''' returns True for an unknown display type even though nothing was sent. Any exception is
-    ''' swallowed and returns False.
+    ''' swallowed, the serial port closed, and returns False.
     ''' </summary>
     Public Function EnviaDisplayCliente(ByVal IO As Object, ByVal Linha1 As String, ByVal Linha2 As String) As Boolean
         ' se o cliente estiver usando CL5000 ou VC10 Bematech
@@ -53,7 +53,7 @@ Module Module1
         Try
             Select Case UCase(UsarCLS.Config_Perifericos_Display_Torre)
                 Case "GRADUAL"
-                    varRetorno = IO.Open(UsarCLS.Config_Perifericos_Display_Torre_Serial, "baud=9600 parity=8 data=n stop=1")
+                    varRetorno = IO.Open(UsarCLS.Config_Perifericos_Display_Torre_Serial, "baud=9600 parity=n data=8 stop=1")
                     ' Forty blanks are written at the same position before the real text to
                     ' overwrite what was shown. Linha1 and Linha2 are joined with no separator.
                     IO.WriteString(Chr(27) + Chr(80) + Chr(1) + Chr(1) & Space(40))
@@ -61,7 +61,7 @@ Module Module1
                     IO.Close()
 
                 Case "WILBOR"
-                    varRetorno = IO.Open(UsarCLS.Config_Perifericos_Display_Torre_Serial, "baud=9600 parity=8 data=n stop=1")
+                    varRetorno = IO.Open(UsarCLS.Config_Perifericos_Display_Torre_Serial, "baud=9600 parity=n data=8 stop=1")
                     IO.WriteString(Chr(27) + Chr(80) + Chr(1) + Chr(1) & Space(40))
                     IO.WriteString(Chr(27) + Chr(80) + Chr(1) + Chr(1) & Linha1 & Linha2)
                     IO.Close()
@@ -79,7 +79,7 @@ Module Module1
                     EnviaStr_Torre(envia)
                     Close_Torre()
                 Case "GERTEC"
-                    varRetorno = IO.Open(UsarCLS.Config_Perifericos_Display_Torre_Serial, "baud=9600 parity=8 data=n stop=1")
+                    varRetorno = IO.Open(UsarCLS.Config_Perifericos_Display_Torre_Serial, "baud=9600 parity=n data=8 stop=1")
                     Windows.Forms.Application.DoEvents()
                     ' Each line is sent with its own positioning prefix, so here the length of
                     ' Linha1 does not affect where Linha2 starts.
@@ -88,7 +88,7 @@ Module Module1
                     IO.Close()
 
                 Case "ELO"
-                    varRetorno = IO.Open(UsarCLS.Config_Perifericos_Display_Torre_Serial, "baud=9600 parity=8 data=n stop=1")
+                    varRetorno = IO.Open(UsarCLS.Config_Perifericos_Display_Torre_Serial, "baud=9600 parity=n data=8 stop=1")
                     IO.WriteString(Chr(31) + Chr(17) & Linha1 & Linha2)
                     IO.Close()
                 Case "BEMATECH VC-10"
@@ -101,6 +101,7 @@ Module Module1
             End Select
             EnviaDisplayCliente = True
         Catch EX As Exception
+            Try : IO.Close() : Catch : End Try
         End Try
 
     End Function

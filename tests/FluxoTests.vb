@@ -62,6 +62,8 @@ Public Class FluxoTests
         Espera(Function() Tela.txtUsado.Text = "15")
         Digita(Tela, "{ENTER}")
         Assert.That({Tela.txtSenha.Visible, Tela.gboxTeclado.Enabled}, [Is].EqualTo({True, False}))
+        Tela.Refresh()
+        Assert.That(Tela.ActiveControl, [Is].SameAs(Tela.txtSenha), "a repaint leaves the focus in the password")
         Assert.That(Espera(Function() Tela.pbMenuTop.Text = "< Digite sua senha >"), [Is].True)
         Using Mao As New Respostas("OK", "OK", "Sim")
             Digita(Tela, "{ENTER}")
@@ -72,6 +74,14 @@ Public Class FluxoTests
             Assert.That(Mao.Vistas, [Is].EqualTo({"Senha em branco ! [OK]", "Senha não confere ! [OK]", "Confirma o uso de 15 ponto(s) para o desconto ? [Nao Sim]"}))
         End Using
         Assert.That({Tela.clOkFidelidade, Tela.clCodigoFidelidade, Tela.clPontoFidelidade, Tela.clUsadoFidelidade, Tela.IsDisposed}, [Is].EqualTo({True, "601", "25,5", "15", True}))
+    End Sub
+
+    <Test>
+    Public Sub PlainMessageBoxStylesShowTheirButtons()
+        Using Mao As New Respostas("Sim", "OK")
+            Assert.That(Tela.ShowMessageBox("Continuar ?", MsgBoxStyle.YesNo, "Fidelidade"), [Is].EqualTo(MsgBoxResult.Yes))
+            Assert.That(Tela.ShowMessageBox("Pronto", MsgBoxStyle.OkOnly, "Fidelidade"), [Is].EqualTo(MsgBoxResult.Ok))
+        End Using
     End Sub
 
     <Test>

@@ -44,10 +44,10 @@ Public Class RemotoTests
         Cartao(304, "ANA")
         Dim Servico As New br.com.welvevik.www.Service1
         Assert.That(Servico.Teste(), [Is].Not.Empty)
-        Dim Pedido = Servico.BeginSalvaImagem(42, 304, 1, Nothing, Nothing)
+        Dim Pedido = Servico.BeginSalvaImagem(New Byte() {137, 80, 78, 71}, 304, 1, Nothing, Nothing)
         Assert.That(Servico.EndSalvaImagem(Pedido), [Is].True)
-        Assert.That(NoBanco("SELECT [Foto] FROM [Fotos] WHERE [Código Cliente] = 304").Rows(0)("Foto"), [Is].EqualTo(New Byte() {42}))
-        Assert.That(Servico.SalvaImagem(42, 304, 2), [Is].False)
+        Assert.That(NoBanco("SELECT [Foto] FROM [Fotos] WHERE [Código Cliente] = 304").Rows(0)("Foto"), [Is].EqualTo(New Byte() {137, 80, 78, 71}))
+        Assert.That(Servico.SalvaImagem(New Byte() {42}, 304, 2), [Is].False)
     End Sub
 
 End Class

@@ -95,7 +95,7 @@ Module Program
                     Escritor.WriteString("Serviço de fidelidade no ar")
                 Case "SalvaImagem"
                     Using Cnx As New SqlConnection(Conexao), Cmd As New SqlCommand("UPDATE [Fotos] SET [Foto] = @Foto WHERE [Código Cliente] = @Cliente AND [Loja] = @Loja", Cnx)
-                        Cmd.Parameters.AddWithValue("@Foto", New Byte() {CByte(Parametro("Imagem"))})
+                        Cmd.Parameters.AddWithValue("@Foto", Convert.FromBase64String(Parametro("Imagem")))
                         Cmd.Parameters.AddWithValue("@Cliente", CInt(Parametro("CodigoClienteFoto")))
                         Cmd.Parameters.AddWithValue("@Loja", CInt(Parametro("CodigoLojaFoto")))
                         Cnx.Open()

@@ -35,12 +35,12 @@ Namespace br.com.welvevik.www
         End Function
         
         <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://tempuri.org/WebserviceFidelidade1/Service1/SalvaImagem", RequestNamespace:="http://tempuri.org/WebserviceFidelidade1/Service1", ResponseNamespace:="http://tempuri.org/WebserviceFidelidade1/Service1", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)>  _
-        Public Function SalvaImagem(ByVal Imagem As Byte, ByVal CodigoClienteFoto As Integer, ByVal CodigoLojaFoto As Integer) As Boolean
+        Public Function SalvaImagem(ByVal Imagem() As Byte, ByVal CodigoClienteFoto As Integer, ByVal CodigoLojaFoto As Integer) As Boolean
             Dim results() As Object = Me.Invoke("SalvaImagem", New Object() {Imagem, CodigoClienteFoto, CodigoLojaFoto})
             Return CType(results(0),Boolean)
         End Function
         
-        Public Function BeginSalvaImagem(ByVal Imagem As Byte, ByVal CodigoClienteFoto As Integer, ByVal CodigoLojaFoto As Integer, ByVal callback As System.AsyncCallback, ByVal asyncState As Object) As System.IAsyncResult
+        Public Function BeginSalvaImagem(ByVal Imagem() As Byte, ByVal CodigoClienteFoto As Integer, ByVal CodigoLojaFoto As Integer, ByVal callback As System.AsyncCallback, ByVal asyncState As Object) As System.IAsyncResult
             Return Me.BeginInvoke("SalvaImagem", New Object() {Imagem, CodigoClienteFoto, CodigoLojaFoto}, callback, asyncState)
         End Function
         
