@@ -58,9 +58,7 @@ Public Class FRM_Fidelidade
             Exit Sub
         End If
         If TestaConexaoLocal() Then
-            Dim UsarCfg As Boolean
-            UsarCfg = UsarCLS.ConfiguracaoMrCHEF(False)
-            If UsarCfg = False Then
+            If UsarCLS.ConfiguracaoMrCHEF(False) = False Then
                 Close()
                 Exit Sub
             End If
@@ -318,7 +316,6 @@ Public Class FRM_Fidelidade
                 Exit Function
             End If
 
-            dts = New DataSet
             dts = UsarFLD.RetornaDataSet(UsarFLD.ConexaoBD, "SELECT * FROM [Fotos] WHERE [Código Cliente] = " + UsarFLD.crtNumero(tjCodigo), UsarFLD.RemotoBD)
             If dts.Tables(0).Rows.Count = 0 Then
                 If ShowMessageBox("Cliente não encontrado, deseja ativar este cartão ?", vbYesNo + vbQuestion, "Fidelidade") = vbNo Then
@@ -469,7 +466,7 @@ Public Class FRM_Fidelidade
 
             For vtInt = 1 To clPwdFidelidade.Length
                 If IsNumeric(Mid(clPwdFidelidade, vtInt, 1)) = False Then
-                    clPwdFidelidade = Replace(clPwdFidelidade, Mid(clPwdFidelidade, vtInt, 1), Mid(CInt(Asc(Mid(clPwdFidelidade, vtInt, 1))), 1, 1), 1, -1)
+                    clPwdFidelidade = Replace(clPwdFidelidade, Mid(clPwdFidelidade, vtInt, 1), Mid(Asc(Mid(clPwdFidelidade, vtInt, 1)), 1, 1), 1, -1)
                 End If
             Next
             ValidaCodigo = True
@@ -625,7 +622,7 @@ Public Class FRM_Fidelidade
 
     Private Sub FRM_Fidelidade_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles MyBase.KeyPress
         Try
-            If e.KeyChar = Chr(13) Then
+            If e.KeyChar = ControlChars.Cr Then
                 If Me.txtCodigo.Text.Trim <> "" Then
                     Call ConfirmaPt()
                     e.Handled = False

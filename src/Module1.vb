@@ -75,7 +75,7 @@ Module Module1
                     Open_Torre(Inicio, Fim, Retorno)
                     CursorOff_Torre()
                     Limpa_Torre()
-                    Dim envia As [String] = Linha1 & Linha2
+                    Dim envia As String = Linha1 & Linha2
                     EnviaStr_Torre(envia)
                     Close_Torre()
                 Case "GERTEC"
@@ -95,7 +95,7 @@ Module Module1
                     Bematech_CD_AbrePortaSerial(UsarCLS.Config_Perifericos_Display_Torre_Serial)
                     Bematech_CD_ApagaCursor()
                     Bematech_CD_LimpaDisplay()
-                    Dim Texto As [String] = Linha1 & Linha2
+                    Dim Texto As String = Linha1 & Linha2
                     Bematech_CD_EnviaTexto(Texto, 1, 1)
                     Bematech_CD_FechaPortaSerial()
             End Select
@@ -151,16 +151,16 @@ Module Module1
             ' Each 50-character field, if not blank, replaces the value from the configuration
             ' table.
             If Mid(CampoRetorno, 2481, 50).Trim <> "" Then
-                UsarFLD.dtSource = (Mid(CampoRetorno, 2481, 50)).Trim
+                UsarFLD.dtSource = Mid(CampoRetorno, 2481, 50).Trim
             End If
             If Mid(CampoRetorno, 2531, 50).Trim <> "" Then
-                UsarFLD.dtBase = (Mid(CampoRetorno, 2531, 50)).Trim
+                UsarFLD.dtBase = Mid(CampoRetorno, 2531, 50).Trim
             End If
             If Mid(CampoRetorno, 2581, 50).Trim <> "" Then
-                UsarFLD.userID = (Mid(CampoRetorno, 2581, 50)).Trim
+                UsarFLD.userID = Mid(CampoRetorno, 2581, 50).Trim
             End If
             If Mid(CampoRetorno, 2631, 50).Trim <> "" Then
-                UsarFLD.PasswordId = (Mid(CampoRetorno, 2631, 50)).Trim
+                UsarFLD.PasswordId = Mid(CampoRetorno, 2631, 50).Trim
             End If
             'montar a variável de conexão de dados
             UsarFLD.ConexaoBD = "data source=" & UsarFLD.dtSource & ";database=" & UsarFLD.dtBase & "; UID=" & UsarFLD.userID & "; pwd=" & UsarFLD.PasswordId & ";"

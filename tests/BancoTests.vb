@@ -1,4 +1,4 @@
-' The jobs that read and write the databases, through the SQL Server stand-in that scripts/standins.sh starts.
+' What reads and writes the databases, through the SQL Server stand-in that scripts/standins.sh starts.
 <TestFixture>
 Public Class BancoTests
 

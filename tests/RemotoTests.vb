@@ -1,5 +1,5 @@
-' The remote mode ([Fidelidade] Webservice=1): the data jobs through br.com.welvevik.www.Service1 and the
-' web service stand-in, which the test host's .config names as its proxy.
+' The remote mode ([Fidelidade] Webservice=1): queries and commands through br.com.welvevik.www.Service1 and
+' the web service stand-in, which scripts/test.sh names as the proxy (http_proxy).
 <TestFixture>
 Public Class RemotoTests
 
